@@ -2,7 +2,7 @@
 ''' Start dialog with one radio button per image name. Being in the same container makes them
 ''' exclusive, so one is always checked.
 ''' </summary>
-Public NotInheritable Class MainForm
+Public NotInheritable Class SelectForm
 
     '按钮数组大小定义
     Private rButtonArray(MemoryGame._imageNames.Length - 1) As RadioButton
