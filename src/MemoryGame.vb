@@ -19,6 +19,7 @@ Friend Module MemoryGame
 
     Public Sub StartGame()
         _gameState = 1
+        _hideCount = 0
 
         Randomize(Now.Millisecond)
 
@@ -26,7 +27,7 @@ Friend Module MemoryGame
         _targetIndex = Int(Rnd() * _imageNames.Length)
         ' The path is relative to the working directory, and the suffix follows the full name,
         ' e.g. "Hund.jpg-Background.jpg".
-        _sourceImage = New Bitmap("..\..\Bibliothek_Pictures\" & _imageNames(_targetIndex) & "-Background.jpg")
+        _sourceImage = New Bitmap("../../Bibliothek_Pictures/" & _imageNames(_targetIndex) & "-Background.jpg")
 
         ' Cells are reset to -1 before `CreatePic` writes the solved layout, which `Shuffle` then
         ' mixes.
@@ -126,8 +127,9 @@ Friend Module MemoryGame
     End Sub
 
     Private Sub finishedPermission()
-        ResultForm.Show()
-        ResultForm.Focus()
+        ' The picture choice opens once the player confirms the step-1 message with its OK.
+        If ResultForm.ShowDialog() = DialogResult.OK Then SelectForm.Show()
+        ResultForm.Dispose()
     End Sub
 
     Public Sub CheckResult()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Each screen button clears GyneopsWiz first, so the new screen is not drawn over the old
+''' Each screen button clears MainForm first, so the new screen is not drawn over the old
 ''' controls.
 ''' </summary>
 Public NotInheritable Class MenuForm
@@ -11,22 +11,22 @@ Public NotInheritable Class MenuForm
     ''' ResumeButton starts disabled in the designer, so this runs only once something enables it.
     ''' </summary>
     Private Sub ResumeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumeButton.Click
-        MyForms.GetForms().GyneopsWiz.Controls.Clear()
-        IntroScreen.ShowIntro(MyForms.GetForms().GyneopsWiz)
+        MainForm.Controls.Clear()
+        IntroScreen.ShowIntro(MainForm)
     End Sub
 
     Private Sub OptionsButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionsButton.Click
-        MyForms.GetForms().GyneopsWiz.Controls.Clear()
+        MainForm.Controls.Clear()
         SplashOverlay.Show()
     End Sub
 
     Private Sub StartGameButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartGameButton.Click
-        MyForms.GetForms().GyneopsWiz.Controls.Clear()
+        MainForm.Controls.Clear()
         MemoryGame.StartGame()
     End Sub
 
     Private Sub ContinueButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContinueButton.Click
-        MyForms.GetForms().GyneopsWiz.Controls.Clear()
+        MainForm.Controls.Clear()
         MemoryGame.StartGame()
         ' Unlike Start, this also runs SlidingPuzzle.Initialize after MemoryGame.StartGame on the
         ' same cleared form.
@@ -34,12 +34,12 @@ Public NotInheritable Class MenuForm
     End Sub
 
     Private Sub ScoresButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScoresButton.Click
-        MyForms.GetForms().GyneopsWiz.Controls.Clear()
+        MainForm.Controls.Clear()
         ScoreScreen.ShowScores()
     End Sub
 
     Private Sub BackButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackButton.Click
-        ' Unlike the other buttons, Back does not clear GyneopsWiz here.
+        ' Unlike the other buttons, Back does not clear MainForm here.
         ScoreScreen.ReturnToMenu()
     End Sub
 End Class

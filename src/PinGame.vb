@@ -2,7 +2,7 @@ Imports System.Security.Cryptography, System.Text
 Imports System.Math
 
 ''' <summary>
-''' Builds the code screen on GyneopsWiz: four one-digit boxes, a hint label under each, a check
+''' Builds the code screen on MainForm: four one-digit boxes, a hint label under each, a check
 ''' button and a countdown that ticks once a second.
 ''' </summary>
 Module PinGame
@@ -17,6 +17,7 @@ Module PinGame
     Public Sub StartGame()
         ' ResultForm_Load has no case for state 4, so its dialog keeps the designer defaults here.
         MemoryGame._gameState = 4
+        SecondsCount = 30
         ' Int(Rnd() * 9000) + 1000 spans 1000 to 9999, so the code always has four digits and
         ' never starts with zero.
         GynRndSec = Int(Rnd() * 9000) + 1000
@@ -32,10 +33,10 @@ Module PinGame
         TimerLabel = New Label With {.Name = "TimerLabel", .Location = New Point(600, 600)}
         GyneopsWizTimer = New Timer With {.Enabled = True, .Interval = 1000}
         GyneopsWizButton = New Button With {.Name = "GyneopsWizButton", .Text = ChrW(10004), .Location = New Point(500, 500)}
-        MyForms.GetForms().GyneopsWiz.Controls.AddRange(GyneopsWizBox)
-        MyForms.GetForms().GyneopsWiz.Controls.AddRange(GyneopsWizLabel)
-        MyForms.GetForms().GyneopsWiz.Controls.Add(GyneopsWizButton)
-        MyForms.GetForms().GyneopsWiz.Controls.Add(TimerLabel)
+        MainForm.Controls.AddRange(GyneopsWizBox)
+        MainForm.Controls.AddRange(GyneopsWizLabel)
+        MainForm.Controls.Add(GyneopsWizButton)
+        MainForm.Controls.Add(TimerLabel)
         AddHandler GyneopsWizButton.Click, AddressOf GyneopsAnswerCheck
         AddHandler GyneopsWizTimer.Tick, AddressOf OnCountdownTick
         ' Focus comes after the boxes are on the form, since a control off the form cannot take
@@ -49,7 +50,7 @@ Module PinGame
         If SecondsCount = 0 Then
             ' Stopping the timer first keeps the countdown from going below zero.
             GyneopsWizTimer.Enabled = False
-            MyForms.GetForms().GyneopsWiz.GyneopsWizFail()
+            MainForm.GyneopsWizFail()
         End If
     End Sub
     Private Sub GyneopsChangeFocus(sender As Object, e As KeyEventArgs)
@@ -91,7 +92,7 @@ Module PinGame
         Next
         If InputValue = GynRndSec Then
             GyneopsWizTimer.Enabled = False
-            MyForms.GetForms().GyneopsWiz.Gyneopssuccess()
+            MainForm.Gyneopssuccess()
         Else
             MsgBox("You have entered the wrong code!", Title:=String.Empty)
             GyneopsWizBox(0).Focus()

@@ -72,7 +72,7 @@ Module SlidingPuzzle
         pic.Size = New Size(宽度, 高度)
         pic.Location = New Point(区域标记, 行标记)
 
-        窗体主体.Controls.Add(pic)
+        MainForm.Controls.Add(pic)
     End Sub
 
     Public Sub CreateStatusLabel()
@@ -85,7 +85,7 @@ Module SlidingPuzzle
             .BackColor = 标题颜色
             }
 
-        窗体主体.Controls.Add(l)
+        MainForm.Controls.Add(l)
 
 
     End Sub
@@ -312,8 +312,16 @@ Module SlidingPuzzle
             If _tilePositions(i) <> i Then Exit Sub
         Next
         MsgBox("Bravo! 你通过这个游戏。", MsgBoxStyle.OkOnly, String.Empty)
-        窗体主体.Controls.Clear()
+        MainForm.Controls.Clear()
         载入图标()
+    End Sub
+
+    '载入图标：进入第3步，显示其信息，然后开始密码游戏
+    Private Sub 载入图标()
+        MemoryGame._gameState = 3
+        ResultForm.ShowDialog()
+        ResultForm.Dispose()
+        PinGame.StartGame()
     End Sub
 
 End Module

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Builds the welcome overlay directly on MainWindow.
+''' Builds the welcome overlay directly on MainForm.
 ''' </summary>
 Module SplashOverlay
     '定义控件
@@ -13,10 +13,10 @@ Module SplashOverlay
         IntroScreen._introEnabled = False
 
         '设置背景色
-        My.Forms.MainWindow.BackColor = Color.AliceBlue
+        MainForm.BackColor = Color.AliceBlue
 
         '导入背景图片
-        My.Forms.MainWindow.BackgroundImage = New Bitmap("background.png")
+        MainForm.BackgroundImage = New Bitmap("background.png")
 
         ShowTitle()
     End Sub
@@ -45,7 +45,7 @@ Module SplashOverlay
             .ForeColor = Color.White
         }
 
-        ' Despite its name, clicking this label closes MainWindow.
+        ' Despite its name, clicking this label closes MainForm.
         cpStart = New Label() With {
             .Name = "Start",
             .TextAlign = ContentAlignment.MiddleCenter,
@@ -68,9 +68,9 @@ Module SplashOverlay
             .Interval = 100
         }
 
-        My.Forms.MainWindow.Controls.Add(cpTitle)
-        My.Forms.MainWindow.Controls.Add(cpEnter)
-        My.Forms.MainWindow.Controls.Add(cpStart)
+        MainForm.Controls.Add(cpTitle)
+        MainForm.Controls.Add(cpEnter)
+        MainForm.Controls.Add(cpStart)
 
 
         '控制样式
@@ -121,7 +121,7 @@ Module SplashOverlay
     Private Sub CpEnter_Click()
 
         ' Clearing removes the labels, but timers are not controls and must be stopped separately.
-        My.Forms.MainWindow.Controls.Clear()
+        MainForm.Controls.Clear()
         lTitle.Enabled = False
         lEnter.Enabled = False
 
@@ -130,6 +130,6 @@ Module SplashOverlay
     End Sub
 
     Private Sub CpStart_Click()
-        My.Forms.MainWindow.Close()
+        MainForm.Close()
     End Sub
 End Module
