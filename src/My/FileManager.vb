@@ -33,7 +33,7 @@ Friend Module IntroScreen
         With display
             .Name = "itl"
             .Text = "CodePage"
-            .Size = New Size(520, 100)
+            .Size = New Size(520, 120)
             .Font = New Font("Microsoft Sans Serif", 70)
             .ForeColor = Color.White
             .BackColor = Color.Black
