@@ -31,6 +31,7 @@ Public Class WelcomeTests
                    Ui.Raise(enter, "MouseLeave", EventArgs.Empty)
                    Assert.Equal(180, enter.ForeColor.A)
                End Sub)
+        ' The sound plays on a thread-pool thread; a missing file would end the run here.
         Thread.Sleep(500)
     End Sub
 
