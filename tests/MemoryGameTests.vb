@@ -3,10 +3,8 @@ Public Class MemoryGameTests
 
     <Fact>
     Public Sub RoundUncoversFiveCardsThenShowsStep1AndTheChoice()
-        Ui.Start()
+        NewRound()
         Ui.Run(Sub()
-                   Main.Controls.Clear()
-                   MemoryGame.StartGame()
                    Dim tiles = Main.Controls.OfType(Of PictureBox).ToArray()
                    Assert.Equal(16, tiles.Length)
                    Assert.Equal(16, tiles.Select(Function(t) t.Location).Distinct().Count())

@@ -2,11 +2,7 @@
 Public Class MenuTests
 
     Private Function OpenMenu() As MenuForm
-        Ui.Start()
-        Ui.Run(Sub()
-                   Main.Controls.Clear()
-                   MemoryGame.StartGame()
-               End Sub)
+        NewRound()
         Return Ui.Dialog(Of MenuForm)()
     End Function
 

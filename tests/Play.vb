@@ -21,12 +21,19 @@ Friend Module Play
         Ui.Raise(MemoryGame._cardButtons(index), "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
 
-    ''' <summary>Starts a round, uncovers five cards and confirms the step-1 message; hands back the picture choice.</summary>
-    Public Function PlayRound() As SelectForm
+    ''' <summary>Starts a memory round on a cleared main window, as the menu's Start does.</summary>
+    Public Sub NewRound()
         Ui.Start()
         Ui.Run(Sub()
                    Main.Controls.Clear()
                    MemoryGame.StartGame()
+               End Sub)
+    End Sub
+
+    ''' <summary>Starts a round, uncovers five cards and confirms the step-1 message; hands back the picture choice.</summary>
+    Public Function PlayRound() As SelectForm
+        NewRound()
+        Ui.Run(Sub()
                    For i = 0 To 3
                        ClickCard(i)
                    Next
@@ -42,12 +49,8 @@ Friend Module Play
 
     ''' <summary>Starts the puzzle as the menu's Continue does.</summary>
     Public Sub StartPuzzle()
-        Ui.Start()
-        Ui.Run(Sub()
-                   Main.Controls.Clear()
-                   MemoryGame.StartGame()
-                   SlidingPuzzle.Initialize()
-               End Sub)
+        NewRound()
+        Ui.Run(Sub() SlidingPuzzle.Initialize())
     End Sub
 
     ''' <summary>Drags a tile by (dx, dy) with the cursor, as the mouse handlers read it.</summary>
