@@ -76,8 +76,8 @@ Module SplashOverlay
         '控制样式
         AddHandler cpEnter.Click, AddressOf CpEnter_Click
         AddHandler cpStart.Click, AddressOf CpStart_Click
-        AddHandler cpEnter.MouseMove, AddressOf OnMouseOver
-        AddHandler cpStart.MouseMove, AddressOf OnMouseOver
+        AddHandler cpEnter.MouseEnter, AddressOf OnMouseOver
+        AddHandler cpStart.MouseEnter, AddressOf OnMouseOver
         AddHandler cpEnter.MouseLeave, AddressOf OnMouseLeave
         AddHandler cpStart.MouseLeave, AddressOf OnMouseLeave
         AddHandler lTitle.Tick, AddressOf lTitle_Tick
@@ -106,15 +106,15 @@ Module SplashOverlay
     End Sub
 
     Private Sub OnMouseOver(sender As Object, e As EventArgs)
-        ' Hover shows opaque text and leaving restores alpha 180 (about 71 %). Both play the same
-        ' sound file.
-        sender.ForeColor = Color.FromArgb(255, Color.Black)
+        ' Hover makes the background opaque and leaving restores its alpha 180 (about 71 %). Both
+        ' play the same sound file.
+        sender.BackColor = Color.FromArgb(255, Color.Black)
         My.Computer.Audio.Play("ButtonEffect")
     End Sub
 
 
     Private Sub OnMouseLeave(sender As Object, e As EventArgs)
-        sender.ForeColor = Color.FromArgb(180, Color.Black)
+        sender.BackColor = Color.FromArgb(180, Color.Black)
         My.Computer.Audio.Play("ButtonEffect")
     End Sub
 
