@@ -31,6 +31,8 @@ Module PinGame
             AddHandler GyneopsWizBox(ObjectCount).MouseClick, AddressOf GyneopsSelect
         Next
         TimerLabel = New Label With {.Name = "TimerLabel", .Location = New Point(600, 600)}
+        ' A countdown left running by an earlier round would tick on this one's counter.
+        If GyneopsWizTimer IsNot Nothing Then GyneopsWizTimer.Dispose()
         GyneopsWizTimer = New Timer With {.Enabled = True, .Interval = 1000}
         GyneopsWizButton = New Button With {.Name = "GyneopsWizButton", .Text = ChrW(10004), .Location = New Point(500, 500)}
         MainForm.Controls.AddRange(GyneopsWizBox)
@@ -44,7 +46,8 @@ Module PinGame
         GyneopsWizBox(0).Focus()
     End Sub
     Public Sub OnCountdownTick()
-
+        ' The menu clears the code screen without stopping the countdown; it ends here instead.
+        If TimerLabel.Parent Is Nothing Then GyneopsWizTimer.Dispose() : Exit Sub
         SecondsCount -= 1
         TimerLabel.Text = SecondsCount
         If SecondsCount = 0 Then

@@ -78,4 +78,21 @@ Public Class CodeGameTests
                End Sub)
         EndCodeGame()
     End Sub
+
+    <Fact>
+    Public Sub RestartingOrLeavingThroughTheMenuStopsTheCountdown()
+        NewRound()
+        Dim menu = Ui.Dialog(Of MenuForm)()
+        StartCodeGame()
+        Dim countdown As Windows.Forms.Timer = Ui.Get(Function() GetType(PinGame).GetField("GyneopsWizTimer", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing))
+        StartCodeGame()
+        Ui.Run(Sub()
+                   Assert.False(countdown.Enabled)
+                   menu.StartGameButton.PerformClick()
+                   For i = 1 To 30
+                       PinGame.OnCountdownTick()
+                   Next
+                   Assert.Equal(16, Main.Controls.OfType(Of Button).Count())
+               End Sub)
+    End Sub
 End Class
