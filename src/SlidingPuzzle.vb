@@ -141,7 +141,7 @@ Module SlidingPuzzle
             If sum >= 4 Then
                 If _cells(sum Mod 4, sum \ 4 - 1) = 15 And mousey2 < mousey1 Then
                     If p2 - y <= 150 Then
-                        e.Location = New Point(p1, p2 + (mousey2 - mousey1))
+                        e.Location = New Point(p1, p2 + Math.Max(mousey2 - mousey1, -150))
                     End If
 
                 End If
@@ -152,7 +152,7 @@ Module SlidingPuzzle
             If sum Mod 4 <> 3 Then
                 If _cells((sum Mod 4) + 1, sum \ 4) = 15 And mousex2 > mousex1 Then
                     If x - p1 <= 150 Then
-                        e.Location = New Point(p1 + (mousex2 - mousex1), p2)
+                        e.Location = New Point(p1 + Math.Min(mousex2 - mousex1, 150), p2)
                     End If
 
                 End If
@@ -163,7 +163,7 @@ Module SlidingPuzzle
             If sum < 12 Then
                 If _cells(sum Mod 4, sum \ 4 + 1) = 15 And mousey2 > mousey1 Then
                     If y - p2 <= 150 Then
-                        e.Location = New Point(p1, p2 + (mousey2 - mousey1))
+                        e.Location = New Point(p1, p2 + Math.Min(mousey2 - mousey1, 150))
                     End If
 
                 End If
@@ -173,7 +173,7 @@ Module SlidingPuzzle
             If sum Mod 4 <> 0 Then
                 If _cells((sum Mod 4) - 1, sum \ 4) = 15 And mousex2 < mousex1 Then
                     If p1 - x <= 150 Then
-                        e.Location = New Point(p1 + (mousex2 - mousex1), p2)
+                        e.Location = New Point(p1 + Math.Max(mousex2 - mousex1, -150), p2)
                     End If
                 End If
             End If
@@ -263,7 +263,7 @@ Module SlidingPuzzle
             ' CShort rounds, so values 0–4 occur. A 4, or the -1 set at an edge, matches no branch
             ' in MoveTile and moves nothing.
             If 组件当前位置 = 0 Then
-                If 当前序号 > 4 Then
+                If 当前序号 >= 4 Then
                     上一方向 = _cells((当前序号 - 4) Mod 4, (当前序号 - 4) \ 4)
                 Else
                     组件当前位置 = -1
