@@ -118,7 +118,7 @@ Friend Module MemoryGame
 
             _hideCount += 1
             ' The text shows the uncovers left. After 2 clicks it reads 3.
-            _statusLabel.Text = "You made " & CType(5 - _hideCount, Short) & " wrong movements"
+            _statusLabel.Text = "You made " & 5 - _hideCount & " wrong movements"
 
             If _hideCount = 5 Then
                 finishedPermission()

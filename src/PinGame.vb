@@ -1,6 +1,3 @@
-Imports System.Security.Cryptography, System.Text
-Imports System.Math
-
 ''' <summary>
 ''' Builds the code screen on MainForm: four one-digit boxes, a hint label under each, a check
 ''' button and a countdown that ticks once a second.
@@ -25,7 +22,7 @@ Module PinGame
             ' TabIndex equals the array index; both focus handlers use it to find the neighbouring
             ' box.
             GyneopsWizBox(ObjectCount) = New TextBox With {.Name = "GyneopsWizBox" & ObjectCount, .Location = New Point(200 + (100 * ObjectCount), 200), .Size = New Drawing.Size(100, 100), .Font = New Drawing.Font("Arial", 60, FontStyle.Bold), .Multiline = True, .MaxLength = 1, .TextAlign = HorizontalAlignment.Center, .TabIndex = ObjectCount}
-            GyneopsWizLabel(ObjectCount) = New Windows.Forms.Label With {.Name = "GyneopsWizLabel" & ObjectCount, .Location = New Point(200 + (100 * ObjectCount), 300), .Size = New Point(100, 100)}
+            GyneopsWizLabel(ObjectCount) = New Windows.Forms.Label With {.Name = "GyneopsWizLabel" & ObjectCount, .Location = New Point(200 + (100 * ObjectCount), 300), .Size = New Size(100, 100)}
             AddHandler GyneopsWizBox(ObjectCount).TextChanged, AddressOf GyneopsChangeFocus
             AddHandler GyneopsWizBox(ObjectCount).KeyDown, AddressOf GyneopsChangeFocus
             AddHandler GyneopsWizBox(ObjectCount).MouseClick, AddressOf GyneopsSelect
@@ -113,7 +110,6 @@ Public NotInheritable Class Support
         Return ("Publisher " & ChrW(174) & " Casey Sample")
     End Function
     Public Shared Function CreateBuffer() As Object
-        Dim ObjectCollection As Object = New Object(2) {}
-        Return ObjectCollection
+        Return New Object(2) {}
     End Function
 End Class

@@ -1,5 +1,3 @@
-Imports System.Math
-
 Public NotInheritable Class ResultForm
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click

@@ -29,7 +29,7 @@ Public NotInheritable Class SelectForm
             '迭代生成按钮
             rButtonArray(i) = New RadioButton() With {
                 .Name = "rBtn" & i,
-                .Size = New Point(60, 30),
+                .Size = New Size(60, 30),
                 .Location = New Point(30, 50 + (30 * i)),
                 .Text = MemoryGame._imageNames(i)
             }
@@ -47,8 +47,7 @@ Public NotInheritable Class SelectForm
         '循环列表找到选中的按钮
         For i = 0 To MemoryGame._imageNames.Length - 1
             ' Only one button can be checked, so CheckResult runs once per click.
-            Dim rBtnChecked As Boolean = rButtonArray(i).Checked
-            If rBtnChecked Then
+            If rButtonArray(i).Checked Then
                 MemoryGame._selectedIndex = i '标记选中的索引
                 MemoryGame.CheckResult() '检查结果
             End If
