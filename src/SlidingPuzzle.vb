@@ -17,14 +17,14 @@ Module SlidingPuzzle
     Private p1 As Integer
     Private p2 As Integer
 
-    Private dx As Object = Color.DimGray
-    Private num As Object = 4
+    Private frameColor As Object = Color.DimGray
+    Private frameWidth As Object = 4
     Private 区域标记 As Object = 700
     Private 行标记 As Object = 50
     Private 宽度 As Object = 200
     Private 高度 As Object = 200
-    Private l As Label
-    Private 标题颜色 As Color = Color.Khaki
+    Private backdrop As Label
+    Private 背景颜色 As Color = Color.Khaki
 
 
     ''' <summary>
@@ -45,7 +45,7 @@ Module SlidingPuzzle
         MemoryGame._cardPictures(15).Dispose()
         MemoryGame._statusLabel.Text = "非常简单，上下左右拖动！"
 
-        CreateStatusLabel()
+        CreateBackdrop()
         CreatePuzzleImage()
         WireTileEvents()
     End Sub
@@ -54,14 +54,14 @@ Module SlidingPuzzle
 
         Dim bm As New Bitmap(StringDecryptor.GetString(1002499363) & MemoryGame._imageNames(MemoryGame._targetIndex) & ".jpg")
 
-        ' Paints a num-pixel frame along each edge. The image must be at least 200×200 or SetPixel
-        ' throws.
+        ' Paints a frameWidth-pixel frame along each edge. The image must be at least 200×200 or
+        ' SetPixel throws.
         For i As Integer = 0 To 199
-            For j As Object = 0 To num - 1
-                bm.SetPixel(0 + j, i, dx)
-                bm.SetPixel(199 - j, i, dx)
-                bm.SetPixel(i, 0 + j, dx)
-                bm.SetPixel(i, 199 - j, dx)
+            For j As Object = 0 To frameWidth - 1
+                bm.SetPixel(0 + j, i, frameColor)
+                bm.SetPixel(199 - j, i, frameColor)
+                bm.SetPixel(i, 0 + j, frameColor)
+                bm.SetPixel(i, 199 - j, frameColor)
             Next
         Next
 
@@ -75,17 +75,17 @@ Module SlidingPuzzle
         MainForm.Controls.Add(pic)
     End Sub
 
-    Public Sub CreateStatusLabel()
+    Public Sub CreateBackdrop()
 
         ' A 600×600 backdrop at (50, 30) covers the 4×150 tile grid exactly.
-        l = New Label With {
+        backdrop = New Label With {
             .Name = "标记",
             .Location = New Point(50, 30),
             .Size = New Size(600, 600),
-            .BackColor = 标题颜色
+            .BackColor = 背景颜色
             }
 
-        MainForm.Controls.Add(l)
+        MainForm.Controls.Add(backdrop)
 
 
     End Sub
@@ -183,7 +183,7 @@ Module SlidingPuzzle
 
 
     Public Sub OnTileMouseUp(e As Object, s As EventArgs)
-        Dim 上一方向 As Short = -1
+        Dim 方向 As Short = -1
         Dim num As Integer = Mid(e.Name, 4)
         Dim sum As Integer = _tilePositions(num)
         Dim x As Integer = e.Location.X
@@ -192,21 +192,21 @@ Module SlidingPuzzle
         ' A drag past half a slot (75 px) commits the move: 0 up, 1 right, 2 down, 3 left.
         ' Otherwise the value stays -1 and MoveTile does nothing.
         If p2 - y > 75 Then
-            上一方向 = 0
+            方向 = 0
 
         ElseIf x - p1 > 75 Then
-            上一方向 = 1
+            方向 = 1
 
         ElseIf y - p2 > 75 Then
-            上一方向 = 2
+            方向 = 2
 
         ElseIf p1 - x > 75 Then
-            上一方向 = 3
+            方向 = 3
 
         End If
 
 
-        MoveTile(上一方向, num, sum)
+        MoveTile(方向, num, sum)
 
         ' The puzzle can only be solved with the blank in the last slot.
         If _tilePositions(15) = 15 Then
@@ -223,23 +223,23 @@ Module SlidingPuzzle
     End Sub
 
     ''' <summary>
-    ''' Assumes the blank is next to 组件当前位置 in direction 行为. It updates both the tile-to-slot map
+    ''' Assumes the blank is next to 组件当前位置 in direction 方向. It updates both the tile-to-slot map
     ''' and the grid.
     ''' </summary>
-    Public Sub MoveTile(行为 As Object, 当前序号 As Object, 组件当前位置 As Object)
+    Public Sub MoveTile(方向 As Object, 当前序号 As Object, 组件当前位置 As Object)
         '对零件交换位置
-        If 行为 = 0 Then
+        If 方向 = 0 Then
             ArrayUtils.SwapObjects(_tilePositions(当前序号), _tilePositions(15))
 
             ArrayUtils.SwapObjects(_cells(组件当前位置 Mod 4, 组件当前位置 \ 4), _cells(组件当前位置 Mod 4, 组件当前位置 \ 4 - 1))
 
-        ElseIf 行为 = 1 Then
+        ElseIf 方向 = 1 Then
             ArrayUtils.SwapObjects(_tilePositions(当前序号), _tilePositions(15))
             ArrayUtils.SwapObjects(_cells(组件当前位置 Mod 4, 组件当前位置 \ 4), _cells(组件当前位置 Mod 4 + 1, 组件当前位置 \ 4))
-        ElseIf 行为 = 2 Then
+        ElseIf 方向 = 2 Then
             ArrayUtils.SwapObjects(_tilePositions(当前序号), _tilePositions(15))
             ArrayUtils.SwapObjects(_cells(组件当前位置 Mod 4, 组件当前位置 \ 4), _cells(组件当前位置 Mod 4, 组件当前位置 \ 4 + 1))
-        ElseIf 行为 = 3 Then
+        ElseIf 方向 = 3 Then
             ArrayUtils.SwapObjects(_tilePositions(当前序号), _tilePositions(15))
             ArrayUtils.SwapObjects(_cells(组件当前位置 Mod 4, 组件当前位置 \ 4), _cells(组件当前位置 Mod 4 - 1, 组件当前位置 \ 4))
         End If
@@ -247,52 +247,52 @@ Module SlidingPuzzle
     End Sub
 
     Public Sub Shuffle()
-        Dim 上一方向 As Integer
-        Dim 组件当前位置 As Short
         Dim 当前序号 As Integer
+        Dim 方向 As Short
+        Dim 组件当前位置 As Integer
         Dim 上一数 As Integer = 1
         Randomize()
         ' Walks the blank through random legal moves. It stops only after 1000 steps and with the
         ' blank back in slot 15, which the mouse-up solved check relies on.
         Do Until 上一数 > 1000 And _tilePositions(15) = 15
 
-            组件当前位置 = CShort(Rnd() * 4)
+            方向 = CShort(Rnd() * 4)
 
-            当前序号 = _tilePositions(15)
+            组件当前位置 = _tilePositions(15)
 
             ' CShort rounds, so values 0–4 occur. A 4, or the -1 set at an edge, matches no branch
             ' in MoveTile and moves nothing.
-            If 组件当前位置 = 0 Then
-                If 当前序号 >= 4 Then
-                    上一方向 = _cells((当前序号 - 4) Mod 4, (当前序号 - 4) \ 4)
+            If 方向 = 0 Then
+                If 组件当前位置 >= 4 Then
+                    当前序号 = _cells((组件当前位置 - 4) Mod 4, (组件当前位置 - 4) \ 4)
                 Else
-                    组件当前位置 = -1
+                    方向 = -1
                 End If
-            ElseIf 组件当前位置 = 1 Then
-                If Not (当前序号 Mod 4 = 3) Then
-                    上一方向 = _cells((当前序号 + 1) Mod 4, (当前序号 + 1) \ 4)
+            ElseIf 方向 = 1 Then
+                If Not (组件当前位置 Mod 4 = 3) Then
+                    当前序号 = _cells((组件当前位置 + 1) Mod 4, (组件当前位置 + 1) \ 4)
                 Else
-                    组件当前位置 = -1
+                    方向 = -1
                 End If
-            ElseIf 组件当前位置 = 2 Then
-                If 当前序号 <= 11 Then
-                    上一方向 = _cells((当前序号 + 4) Mod 4, (当前序号 + 4) \ 4)
+            ElseIf 方向 = 2 Then
+                If 组件当前位置 <= 11 Then
+                    当前序号 = _cells((组件当前位置 + 4) Mod 4, (组件当前位置 + 4) \ 4)
                 Else
-                    组件当前位置 = -1
+                    方向 = -1
 
                 End If
-            ElseIf 组件当前位置 = 3 Then
-                If Not (当前序号 Mod 4 = 0) Then
-                    上一方向 = _cells((当前序号 - 1) Mod 4, (当前序号 - 1) \ 4)
+            ElseIf 方向 = 3 Then
+                If Not (组件当前位置 Mod 4 = 0) Then
+                    当前序号 = _cells((组件当前位置 - 1) Mod 4, (组件当前位置 - 1) \ 4)
                 Else
-                    组件当前位置 = -1
+                    方向 = -1
 
                 End If
             End If
 
             ' Moves the blank into the neighbouring slot, and the tile found there takes the
             ' blank's old slot.
-            MoveTile(组件当前位置, 上一方向, 当前序号)
+            MoveTile(方向, 当前序号, 组件当前位置)
             上一数 += 1
 
         Loop
@@ -300,8 +300,8 @@ Module SlidingPuzzle
 
         ' Places every picture at its shuffled slot.
         For 上一数 = 0 To 15
-            当前序号 = _tilePositions(上一数)
-            MemoryGame._cardPictures(上一数).Location = New Point(50 + (当前序号 Mod 4) * 150, 30 + (当前序号 \ 4) * 150)
+            组件当前位置 = _tilePositions(上一数)
+            MemoryGame._cardPictures(上一数).Location = New Point(50 + (组件当前位置 Mod 4) * 150, 30 + (组件当前位置 \ 4) * 150)
         Next
 
     End Sub
@@ -313,11 +313,11 @@ Module SlidingPuzzle
         Next
         MsgBox("Bravo! 你通过这个游戏。", MsgBoxStyle.OkOnly, String.Empty)
         MainForm.Controls.Clear()
-        载入图标()
+        进入第3步()
     End Sub
 
-    '载入图标：进入第3步，显示其信息，然后开始密码游戏
-    Private Sub 载入图标()
+    '进入第3步：显示其信息，然后开始密码游戏
+    Private Sub 进入第3步()
         MemoryGame._gameState = 3
         ResultForm.ShowDialog()
         ResultForm.Dispose()
