@@ -37,7 +37,7 @@ Friend Module MemoryGame
         createButtons()
         CreatePic()
         SlidingPuzzle.Shuffle()
-        afterEffect()
+        createStatusLabel()
         MenuForm.Show()
     End Sub
 
@@ -55,7 +55,7 @@ Friend Module MemoryGame
                     .BackColor = Color.FromArgb(230, _cardColors(Int(Rnd() * _cardColors.Length)))
                 End With
                 _cardButtons(i * 4 + a).FlatAppearance.BorderSize = 0
-                AddHandler _cardButtons(i * 4 + a).MouseClick, AddressOf changeLocation
+                AddHandler _cardButtons(i * 4 + a).MouseClick, AddressOf uncoverCard
             Next
         Next
 
@@ -96,7 +96,7 @@ Friend Module MemoryGame
 
     Public _statusLabel As Label
 
-    Private Sub afterEffect()
+    Private Sub createStatusLabel()
         _statusLabel = New Label()
         With _statusLabel
             .Name = "correcttxt"
@@ -111,7 +111,7 @@ Friend Module MemoryGame
         MainForm.Controls.Add(_statusLabel)
     End Sub
 
-    Private Sub changeLocation(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub uncoverCard(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         ' Only five buttons can be uncovered; later clicks are ignored.
         If _hideCount < 5 Then
             MainForm.Controls.Remove(sender)
