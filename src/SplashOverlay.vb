@@ -3,7 +3,7 @@
 ''' </summary>
 Module SplashOverlay
     '定义控件
-    Dim cpTitle, cpEnter, cpStart As Label
+    Dim cpTitle, cpEnter, cpExit As Label
     Dim lTitle, lEnter As Timer
 
     '显示欢迎信息
@@ -45,8 +45,7 @@ Module SplashOverlay
             .ForeColor = Color.White
         }
 
-        ' Despite its name, clicking this label closes MainForm.
-        cpStart = New Label() With {
+        cpExit = New Label() With {
             .Name = "Start",
             .TextAlign = ContentAlignment.MiddleCenter,
             .Text = "发现新世界的🙀",
@@ -70,16 +69,16 @@ Module SplashOverlay
 
         MainForm.Controls.Add(cpTitle)
         MainForm.Controls.Add(cpEnter)
-        MainForm.Controls.Add(cpStart)
+        MainForm.Controls.Add(cpExit)
 
 
         '控制样式
         AddHandler cpEnter.Click, AddressOf CpEnter_Click
-        AddHandler cpStart.Click, AddressOf CpStart_Click
+        AddHandler cpExit.Click, AddressOf CpExit_Click
         AddHandler cpEnter.MouseEnter, AddressOf OnMouseOver
-        AddHandler cpStart.MouseEnter, AddressOf OnMouseOver
+        AddHandler cpExit.MouseEnter, AddressOf OnMouseOver
         AddHandler cpEnter.MouseLeave, AddressOf OnMouseLeave
-        AddHandler cpStart.MouseLeave, AddressOf OnMouseLeave
+        AddHandler cpExit.MouseLeave, AddressOf OnMouseLeave
         AddHandler lTitle.Tick, AddressOf lTitle_Tick
 
 
@@ -129,7 +128,7 @@ Module SplashOverlay
         MemoryGame.StartGame()
     End Sub
 
-    Private Sub CpStart_Click()
+    Private Sub CpExit_Click()
         MainForm.Close()
     End Sub
 End Module
