@@ -26,7 +26,7 @@ Friend Module IntroScreen
     Dim display, teamName As Label
     Dim titleMove As Timer
     Dim fadeIn As Timer
-    Dim cursor As Timer
+    Dim messageMove As Timer
 
     Public Sub ShowIntro(ByVal form As Form)
         display = New Label()
@@ -63,14 +63,14 @@ Friend Module IntroScreen
             .Interval = 50
         End With
 
-        cursor = New Timer()
-        With cursor
+        messageMove = New Timer()
+        With messageMove
             .Interval = 50
         End With
 
         AddHandler titleMove.Tick, AddressOf AdvanceTitle
         AddHandler fadeIn.Tick, AddressOf AdvanceMessage
-        AddHandler cursor.Tick, AddressOf MoveMessage
+        AddHandler messageMove.Tick, AddressOf MoveMessage
 
         form.Controls.Add(display)
         form.Controls.Add(teamName)
@@ -81,7 +81,7 @@ Friend Module IntroScreen
         ' These Static values persist between calls, so the intro plays through once per process
         ' and a second `ShowIntro` would not restart it.
         Static locTitle As Short
-        Static steingAmount As Short
+        Static titleWait As Short
         Static colTitle As Short
 
         ' The title drops 15 px per tick. From 0 that takes 17 ticks, about 2.5 s at 150 ms,
@@ -89,8 +89,8 @@ Friend Module IntroScreen
         If locTitle <= 250 Then
             locTitle += 15
             display.Location = New Point(240, locTitle)
-        ElseIf steingAmount <= 10 Then
-            steingAmount += 1
+        ElseIf titleWait <= 10 Then
+            titleWait += 1
         Else
             ' The grey goes 0, 25 … 250, then clamps to 255. That is 11 ticks, and the label and
             ' form brighten together.
@@ -108,7 +108,7 @@ Friend Module IntroScreen
                 display.Visible = False
                 teamName.Visible = True
                 fadeIn.Enabled = True
-                cursor.Enabled = True
+                messageMove.Enabled = True
             End If
         End If
     End Sub
@@ -151,16 +151,16 @@ Friend Module IntroScreen
     Public Sub MoveMessage()
         ' Double keeps the 0.25 px steps, which an integer would drop. The label moves about 1 px
         ' every 4 ticks.
-        Static fadingIn As Double = 150
+        Static messageX As Double = 150
 
-        fadingIn += 0.25
-        teamName.Location = New Point(fadingIn, 175)
+        messageX += 0.25
+        teamName.Location = New Point(messageX, 175)
     End Sub
 
     Public Sub StopTimers()
         titleMove.Dispose()
         fadeIn.Dispose()
-        cursor.Dispose()
+        messageMove.Dispose()
 
         ' This removes every control on the main form, not only the intro labels.
         MainForm.Controls.Clear()
