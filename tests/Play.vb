@@ -8,13 +8,10 @@ Friend Module Play
         End Get
     End Property
 
-    ''' <summary>Brings the welcome screen back as the menu's Options does.</summary>
+    ''' <summary>Brings the welcome screen back as the menu's Back does.</summary>
     Public Sub ShowWelcome()
         Ui.Start()
-        Ui.Run(Sub()
-                   Main.Controls.Clear()
-                   SplashOverlay.Show()
-               End Sub)
+        Ui.Run(AddressOf ScoreScreen.ReturnToMenu)
     End Sub
 
     Public Sub ClickCard(index As Integer)
